@@ -99,54 +99,57 @@ Public Class MiscSettings
 
         'Name			    string	    'Gets or sets the short name of the object. For example, Windows Installer, Human Resources SQL.
         Dim query As System.Management.SelectQuery = New System.Management.SelectQuery("Win32_Service")
-        Dim search As System.Management.ManagementObjectSearcher = New System.Management.ManagementObjectSearcher(query)
+        Using search As System.Management.ManagementObjectSearcher = New System.Management.ManagementObjectSearcher(query)
+            Using services As System.Management.ManagementObjectCollection = search.Get
 
-        ' The loop variable is the class field info, so the last service read stays in it after
-        ' the loop ends.
-        For Each info In search.Get
-            If Not info Is Nothing Then
-                'DisplayName	        string	        'Gets or sets the name used by applications to identify service to the user.
-                Try
-                    ' A property with no value returns Nothing, and ToString then throws. The
-                    ' catch stores "Unknown" instead, so every collection still gets its entry and
-                    ' the lists stay aligned.
-                    _ServiceDisplayName.Add(info("DisplayName").ToString)
-                Catch
-                    _ServiceDisplayName.Add(mUnknown)
-                End Try
-                'Description	string	    'Gets or sets a description of the object. 
-                Try
-                    _ServiceDescription.Add(info("Description").ToString)
-                Catch
-                    _ServiceDescription.Add(mUnknown)
-                End Try
-                'StartMode	    string	    'Gets or sets the start mode for the service. Supported values are: Boot, System, Automatic, Manual, and Disabled.
-                Try
-                    _ServiceStartMode.Add(info("StartMode").ToString)
-                Catch
-                    _ServiceStartMode.Add(mUnknown)
-                End Try
-                'State	        string	    'Gets a string that indicates the current state of the service. State values include: Running, Stopped, and Paused.
-                Try
-                    _ServiceState.Add(info("State").ToString)
-                Catch
-                    _ServiceState.Add(mUnknown)
-                End Try
-                'Status	        string	    'Gets or sets a status for the service. These values are supported by the administration tool, but are not part of SCM. 
-                Try
-                    _ServiceStatus.Add(info("Status").ToString)
-                Catch
-                    _ServiceStatus.Add(mUnknown)
-                End Try
-                'PathName	    string	    'Fully qualified path to the service binary file.
-                Try
-                    _ServicePathName.Add(info("PathName").ToString)
-                Catch
-                    _ServicePathName.Add(mUnknown)
-                End Try
-            End If
-        Next
-        search.Dispose()
+                ' The loop variable is the class field info, so the last service read stays in it,
+                ' disposed, after the loop ends.
+                For Each info In services
+                    If Not info Is Nothing Then
+                        'DisplayName	        string	        'Gets or sets the name used by applications to identify service to the user.
+                        Try
+                            ' A property with no value returns Nothing, and ToString then throws. The
+                            ' catch stores "Unknown" instead, so every collection still gets its entry and
+                            ' the lists stay aligned.
+                            _ServiceDisplayName.Add(info("DisplayName").ToString)
+                        Catch
+                            _ServiceDisplayName.Add(mUnknown)
+                        End Try
+                        'Description	string	    'Gets or sets a description of the object. 
+                        Try
+                            _ServiceDescription.Add(info("Description").ToString)
+                        Catch
+                            _ServiceDescription.Add(mUnknown)
+                        End Try
+                        'StartMode	    string	    'Gets or sets the start mode for the service. Supported values are: Boot, System, Automatic, Manual, and Disabled.
+                        Try
+                            _ServiceStartMode.Add(info("StartMode").ToString)
+                        Catch
+                            _ServiceStartMode.Add(mUnknown)
+                        End Try
+                        'State	        string	    'Gets a string that indicates the current state of the service. State values include: Running, Stopped, and Paused.
+                        Try
+                            _ServiceState.Add(info("State").ToString)
+                        Catch
+                            _ServiceState.Add(mUnknown)
+                        End Try
+                        'Status	        string	    'Gets or sets a status for the service. These values are supported by the administration tool, but are not part of SCM. 
+                        Try
+                            _ServiceStatus.Add(info("Status").ToString)
+                        Catch
+                            _ServiceStatus.Add(mUnknown)
+                        End Try
+                        'PathName	    string	    'Fully qualified path to the service binary file.
+                        Try
+                            _ServicePathName.Add(info("PathName").ToString)
+                        Catch
+                            _ServicePathName.Add(mUnknown)
+                        End Try
+                        info.Dispose()
+                    End If
+                Next
+            End Using
+        End Using
     End Sub
 #End Region
 #End Region

@@ -15,6 +15,8 @@ Namespace System.Management
     End Class
 
     Public Class ManagementObject
+        Implements IDisposable
+
         Friend ReadOnly Properties As New Dictionary(Of String, Object)
 
         Default Public ReadOnly Property Item(ByVal propertyName As String) As Object
@@ -24,6 +26,17 @@ Namespace System.Management
                 Return value
             End Get
         End Property
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+        End Sub
+    End Class
+
+    Public Class ManagementObjectCollection
+        Inherits List(Of ManagementObject)
+        Implements IDisposable
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+        End Sub
     End Class
 
     Public Class ManagementObjectSearcher
@@ -35,8 +48,8 @@ Namespace System.Management
             Me.query = query
         End Sub
 
-        Public Function [Get]() As List(Of ManagementObject)
-            Dim instances As New List(Of ManagementObject)
+        Public Function [Get]() As ManagementObjectCollection
+            Dim instances As New ManagementObjectCollection
             Dim path As String = IO.Path.Combine(Environment.GetEnvironmentVariable("WMI_REPOSITORY"), query.ClassName & ".txt")
             If Not IO.File.Exists(path) Then Return instances
             Dim instance As ManagementObject = Nothing
